@@ -326,6 +326,9 @@ namespace MarketServer.UI
             {
                 try
                 {
+                    // The handler's own writes to the cells must not run it again: Mono raises
+                    // CellValueChanged even for an unchanged value, which would never end.
+                    conn = false;
                     int giNumber = 0;
                     double giBuyPrice = 0;
                     double giOtherPrice = 0;
@@ -397,6 +400,10 @@ namespace MarketServer.UI
                 catch (Exception ex)
                 {
                     ClassLogManager.LogError("商品进货中，单元格内容改变", ex);
+                }
+                finally
+                {
+                    conn = true;
                 }
             }
         }       

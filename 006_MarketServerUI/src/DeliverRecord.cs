@@ -325,6 +325,9 @@ namespace MarketServer.UI
             {
                 try
                 {
+                    // The handler's own writes to the cell must not run it again: Mono raises
+                    // CellValueChanged even for an unchanged value, which would never end.
+                    InintData = false;
                     long TotalNumber = 0;
                     // A lone "-" is what the cell holds just after the user types the minus sign.
                     // The dirty-state handler commits every keystroke, so this case is skipped to
@@ -348,8 +351,7 @@ namespace MarketServer.UI
                             else
                             {
                                 // An issue cannot exceed stock. For example, typing 12 against a
-                                // stock of 8 rewrites the cell to 8. Writing the cell raises this
-                                // event again with the clamped value.
+                                // stock of 8 rewrites the cell to 8.
                                 if (TotalNumber >= Convert.ToInt64(dgvGoodsList[4, e.RowIndex].Value))
                                 {
                                     dgvGoodsList[5, e.RowIndex].Value = Convert.ToInt64(dgvGoodsList[4, e.RowIndex].Value);
@@ -405,6 +407,10 @@ namespace MarketServer.UI
                 catch(Exception ex)
                 {
                     ClassLogManager.LogError("单元格内容改变事件", ex);
+                }
+                finally
+                {
+                    InintData = true;
                 }
             }
         }

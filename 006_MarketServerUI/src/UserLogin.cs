@@ -58,7 +58,7 @@ namespace MarketServer.UI
       password = AdminManager.DecryptoString(password);
       if (password == null)
       {
-        ClassLogManager.LogError("解密字符串时出错::");
+        ClassLogManager.LogError("解密字符串时出错::", null);
         return;
       }
 
@@ -194,7 +194,7 @@ namespace MarketServer.UI
     /// <param name="e">按键事件参数</param>
     private void UserLogin_KeyDown(object sender, KeyEventArgs e)
     {
-      if (e.KeyCode.ToString() == "Return")
+      if (e.KeyCode == Keys.Return)
       {
         LoginMethod();
       }

@@ -1,0 +1,201 @@
+using System;
+using System.Data;
+using System.IO;
+using System.Linq;
+using System.Reflection;
+using System.Windows.Forms;
+using MarketServer.BLL;
+using MarketServer.Model;
+using MarketServer.UI;
+using Xunit;
+
+namespace MarketServer.Tests
+{
+    /// <summary>
+    /// The screens' jobs, run through their own handlers as the program joins them.
+    /// </summary>
+    public class ScreenTests : IDisposable
+    {
+        public ScreenTests()
+        {
+            TestSupport.FreshData();
+            Common.admin = new Admin { AId = 1, AName = "admin" };
+            Common.isChangeAdmin = false;
+        }
+
+        public void Dispose()
+        {
+            foreach (Form form in Application.OpenForms.Cast<Form>().ToList())
+            {
+                if (form is MainFrm)
+                {
+                    form.Hide();
+                }
+                else
+                {
+                    form.Close();
+                }
+            }
+        }
+
+        private static int AddGoods(string name, int stock)
+        {
+            GoodsTypeManager.AddGoodsType(new GoodsType { GtName = "饮料", GtSort = 1 });
+            GoodsInfoManager.AddOrUpdateGoodsInfo(new GoodsInfo { GtId = GoodsTypeManager.GetTypeIdByTypeName("饮料"), GiName = name, GiPrice = 3, GiNumber = stock, GiUnit = "瓶", GiPic = "" });
+            return GoodsInfoManager.GetGoodsIdByGoodsName(name);
+        }
+
+        private static T Open<T>(T form) where T : Form
+        {
+            form.Show();
+            Application.DoEvents();
+            return form;
+        }
+
+        private static void RunMain()
+        {
+            typeof(Common).Assembly.GetType("MarketServer.UI.Program").GetMethod("Main", BindingFlags.NonPublic | BindingFlags.Static).Invoke(null, null);
+        }
+
+        [Fact]
+        public void StartRefusesAnExpiredInstallAndStartsAFreshOne()
+        {
+            File.Delete(Path.Combine(TestSupport.ProgramFolder(), "Data", "SeverConfig.xml"));
+            bool loginShown = false;
+            using (new AutoAnswer(form => { if (form is UserLogin && form.Visible) { loginShown = true; form.Close(); } }))
+            {
+                RunMain();
+            }
+            Assert.True(loginShown);
+            DateTime expiry = AdminManager.GetAdminPassword();
+            Assert.Equal(expiry, WaiterManager.GetWaiterPhone());
+            Assert.InRange((expiry - DateTime.Now).TotalDays, 59.9, 60);
+            Assert.True(File.Exists(Path.Combine(Application.StartupPath, "Data", "SeverConfig.xml")));
+
+            TestSupport.FreshData();
+            string past = DateTime.Now.AddDays(-1).ToString("yyyy-MM-dd HH:mm:ss");
+            AdminManager.UpdateAdminPassword(past);
+            WaiterManager.UpdateWaiterPhone(past);
+            loginShown = false;
+            using (AutoAnswer answer = new AutoAnswer(form => loginShown |= form is UserLogin))
+            {
+                RunMain();
+                Assert.Equal(new[] { Common.OverDay() }, answer.Messages);
+            }
+            Assert.False(loginShown);
+            Assert.StartsWith("您的试用版已到期", Common.OverDay());
+        }
+
+        [Fact]
+        public void LoginRefusesAWrongPasswordAndOpensTheMainWindow()
+        {
+            TestSupport.ProgramFolder();
+            UserLogin login = Open(new UserLogin());
+            TestSupport.Get<TextBox>(login, "txtPassword").Text = "wrong";
+            using (AutoAnswer answer = new AutoAnswer())
+            {
+                TestSupport.Call(login, "LoginMethod");
+                Assert.Equal(new[] { "你输入的密码有误!" }, answer.Messages);
+            }
+            Assert.DoesNotContain(Application.OpenForms.Cast<Form>(), f => f is MainFrm && f.Visible);
+
+            TestSupport.Get<TextBox>(login, "txtPassword").Text = "admin";
+            TestSupport.Call(login, "LoginMethod");
+            Assert.Contains(Application.OpenForms.Cast<Form>(), f => f is MainFrm && f.Visible);
+            Assert.False(login.Visible);
+            Assert.Equal(1, Common.admin.AId);
+            string log = Path.Combine(Application.StartupPath, "SystemLog", DateTime.Now.ToString("yyyy-MM") + "Login.log");
+            Assert.Contains("管理员:admin 登陆", File.ReadAllText(log));
+        }
+
+        [Fact]
+        public void MainWindowItemOpensItsScreen()
+        {
+            AddGoods("可乐", 20);
+            MainFrm main = Open(new MainFrm());
+            main.MainMenuStrip.Items["tsmiNetBarSell"].PerformClick();
+            Application.DoEvents();
+            Assert.Contains(Application.OpenForms.Cast<Form>(), f => f is NetBarSell && f.Visible);
+        }
+
+        [Fact]
+        public void SaleLowersStockAndWritesASellRecord()
+        {
+            int cola = AddGoods("可乐", 2);
+            NetBarSell sell = Open(new NetBarSell());
+            TestSupport.Call(sell, "dgvGoodsInfo_CellClick", sell, new DataGridViewCellEventArgs(0, 0));
+            Assert.Equal("3", TestSupport.Get<TextBox>(sell, "txtTotal").Text);
+            TestSupport.Get<TextBox>(sell, "txtGetMoney").Text = "10";
+            Assert.Equal("7", TestSupport.Get<TextBox>(sell, "txtRemain").Text);
+            using (AutoAnswer answer = new AutoAnswer())
+            {
+                TestSupport.Call(sell, "btnOKBuy_Click", sell, EventArgs.Empty);
+                Assert.Equal(new[] { "确认要购买吗？" }, answer.Messages);
+            }
+            Assert.Equal(1, GoodsInfoManager.GetGoodsInfoById(cola).GiNumber);
+            DataTable records = SellRecordManager.GetSellRecord(DateTime.Today.ToString("yyyy-MM-dd"), DateTime.Today.AddDays(1).ToString("yyyy-MM-dd"));
+            Assert.Equal(1, records.Rows.Count);
+            Assert.Equal(3.0, records.Rows[0]["srTotal"]);
+            Assert.Equal(0, TestSupport.Get<DataGridView>(sell, "dgvBuyList").RowCount);
+        }
+
+        [Fact]
+        public void PurchaseRaisesStockAndWritesRecordsAndTotal()
+        {
+            int cola = AddGoods("可乐", 5);
+            SupplierInfoManager.AddOrUpdateSupplierInfo(new SupplierInfo { SiName = "甲" });
+            AddStock stock = Open(new AddStock());
+            TestSupport.Call(stock, "btnAdd_Click", stock, EventArgs.Empty);
+            DataGridView grid = TestSupport.Get<DataGridView>(stock, "dgvGoodsInfo");
+            Assert.Equal(1, grid.RowCount);
+            grid.Rows[0].Cells["colPrNumber"].Value = "4";
+            grid.Rows[0].Cells["colPrBuyPrice"].Value = "2";
+            Assert.Equal("8", TestSupport.Get<TextBox>(stock, "txtRealCosts").Text);
+            using (AutoAnswer answer = new AutoAnswer())
+            {
+                TestSupport.Call(stock, "tsmiPurchaseOK_Click", stock, EventArgs.Empty);
+                Assert.Equal(new[] { "进货成功！" }, answer.Messages);
+            }
+            Assert.Equal(9, GoodsInfoManager.GetGoodsInfoById(cola).GiNumber);
+            Assert.Equal(1, PurchaseRecordManager.GetPurchaseRecordCount());
+            Assert.Equal(8, PurchaseRecordManager.GetPurechaseTotalCount(DateTime.Today.ToString("yyyy-MM-dd"), DateTime.Today.AddDays(1).ToString("yyyy-MM-dd")));
+        }
+
+        [Fact]
+        public void DeliveryTakesGoodsAndItsSettlementBecomesASale()
+        {
+            int cola = AddGoods("可乐", 10);
+            UI.DeliverRecord deliver = Open(new UI.DeliverRecord());
+            DataGridView grid = TestSupport.Get<DataGridView>(deliver, "dgvGoodsList");
+            grid[5, 0].Value = "3";
+            using (AutoAnswer answer = new AutoAnswer())
+            {
+                TestSupport.Call(deliver, "btnOKGet_Click", deliver, EventArgs.Empty);
+                TestSupport.Call(deliver, "btnOKSell_Click", deliver, EventArgs.Empty);
+                Assert.Equal(new[] { "领货成功或退货成功!", "账目核对完成！" }, answer.Messages);
+            }
+            Assert.Equal(7, GoodsInfoManager.GetGoodsInfoById(cola).GiNumber);
+            Assert.Equal(1, SellRecordManager.GetSellRecordCount());
+            Assert.Equal(0, DeliverRecordManager.GetDeliverRecordCount());
+        }
+
+        [Fact]
+        public void ComputersAreAddedByAnIpRange()
+        {
+            ComputerManage computers = Open(new ComputerManage());
+            TestSupport.Get<TextBox>(computers, "txtBeginIP").Text = "10.0.0.1";
+            TestSupport.Get<TextBox>(computers, "txtEndIP").Text = "10.0.0.3";
+            TestSupport.Get<TextBox>(computers, "txtCNumFirst").Text = "5";
+            TestSupport.Call(computers, "btnAddComputer_Click", computers, EventArgs.Empty);
+            Button add = TestSupport.Get<Button>(computers, "btnAddComputer");
+            for (int i = 0; i < 200 && !add.Enabled; i++)
+            {
+                Application.DoEvents();
+                System.Threading.Thread.Sleep(20);
+            }
+            Assert.True(add.Enabled);
+            Assert.Equal(new[] { 5, 6, 7 }, ComputerManager.GetAllComputers().Rows.Cast<DataRow>().Select(r => Convert.ToInt32(r["cNum"])).OrderBy(n => n));
+            Assert.Equal(3, TestSupport.Get<DataGridView>(computers, "dgvComputerInfo").RowCount);
+        }
+    }
+}
