@@ -24,6 +24,11 @@ namespace MarketServer.UI
         protected int CurrentId;
 
         /// <summary>
+        /// 列表中选中的行
+        /// </summary>
+        protected DataGridViewRow CurrentRow;
+
+        /// <summary>
         /// 下一个编辑框的位置
         /// </summary>
         private int fieldTop = 45;
@@ -119,7 +124,8 @@ namespace MarketServer.UI
         {
             if (e.RowIndex > -1)
             {
-                CurrentId = Convert.ToInt32(dgvList[0, e.RowIndex].Value);
+                CurrentRow = dgvList.Rows[e.RowIndex];
+                CurrentId = Convert.ToInt32(CurrentRow.Cells[0].Value);
                 ShowRecord(CurrentId);
             }
         }

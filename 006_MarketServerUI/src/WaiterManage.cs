@@ -27,8 +27,8 @@ namespace MarketServer.UI
 
         protected override void ShowRecord(int id)
         {
-            txtWName.Text = System.Convert.ToString(dgvList.CurrentRow.Cells[1].Value);
-            txtWPhone.Text = System.Convert.ToString(dgvList.CurrentRow.Cells[2].Value);
+            txtWName.Text = System.Convert.ToString(CurrentRow.Cells[1].Value);
+            txtWPhone.Text = System.Convert.ToString(CurrentRow.Cells[2].Value);
         }
 
         protected override string SaveRecord(int id)
@@ -57,7 +57,7 @@ namespace MarketServer.UI
 
         private bool IsDeliveryman()
         {
-            return System.Convert.ToString(dgvList.CurrentRow.Cells[1].Value) == "送货员";
+            return System.Convert.ToString(CurrentRow.Cells[1].Value) == "送货员";
         }
     }
 }
