@@ -523,7 +523,7 @@ namespace MarketServer.UI
             //判断商品是否在已选列表中[名称判断]
             for (int i = 0; i < this.dgvBuyList.Rows.Count; i++)
             {
-                if (this.dgvBuyList["colBuyGiName", i].Value == this.dgvGoodsInfo["colGiName", this.AllListCurrentRowIndex].Value)
+                if (this.dgvBuyList["colBuyGiName", i].Value == this.dgvGoodsInfo["colgiName", this.AllListCurrentRowIndex].Value)
                 {
                     //刚加进来的。没有选中[多次选择同一商品]
                     this.BuyListCurrentRowIndex = i;

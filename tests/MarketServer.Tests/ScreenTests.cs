@@ -106,6 +106,18 @@ namespace MarketServer.Tests
             Assert.Equal(1, Common.admin.AId);
             string log = Path.Combine(Application.StartupPath, "SystemLog", DateTime.Now.ToString("yyyy-MM") + "Login.log");
             Assert.Contains("管理员:admin 登陆", File.ReadAllText(log));
+
+            // Change of administrator from the main window.
+            AdminManager.AddOrUpateAdmin(new Admin { AName = "李四", APassWord = AdminManager.EncryptoString("2030-01-01 00:00:00#4") });
+            MainFrm main = (MainFrm)Application.OpenForms["MainFrm"];
+            main.MainMenuStrip.Items["tsmiUserLogin"].PerformClick();
+            Assert.True(login.Visible);
+            ComboBox names = TestSupport.Get<ComboBox>(login, "cbUserName");
+            names.SelectedIndex = names.FindStringExact("李四");
+            TestSupport.Get<TextBox>(login, "txtPassword").Text = "4";
+            TestSupport.Call(login, "LoginMethod");
+            Assert.Equal("网吧便利店服务端—当前用户【李四】", main.Text);
+            Assert.Equal("李四", Common.admin.AName);
         }
 
         [Fact]
