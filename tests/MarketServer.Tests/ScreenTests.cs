@@ -100,7 +100,7 @@ namespace MarketServer.Tests
             Assert.DoesNotContain(Application.OpenForms.Cast<Form>(), f => f is MainFrm && f.Visible);
 
             TestSupport.Get<TextBox>(login, "txtPassword").Text = "admin";
-            TestSupport.Call(login, "LoginMethod");
+            TestSupport.Call(login, "UserLogin_KeyDown", login, new KeyEventArgs(Keys.Enter));
             Assert.Contains(Application.OpenForms.Cast<Form>(), f => f is MainFrm && f.Visible);
             Assert.False(login.Visible);
             Assert.Equal(1, Common.admin.AId);
@@ -133,12 +133,14 @@ namespace MarketServer.Tests
         [Fact]
         public void SaleLowersStockAndWritesASellRecord()
         {
-            int cola = AddGoods("可乐", 2);
+            int cola = AddGoods("可乐", 3);
             NetBarSell sell = Open(new NetBarSell());
+            // A second click on the same goods raises its quantity in the basket.
             TestSupport.Call(sell, "dgvGoodsInfo_CellClick", sell, new DataGridViewCellEventArgs(0, 0));
-            Assert.Equal("3", TestSupport.Get<TextBox>(sell, "txtTotal").Text);
+            TestSupport.Call(sell, "dgvGoodsInfo_CellClick", sell, new DataGridViewCellEventArgs(0, 0));
+            Assert.Equal("6", TestSupport.Get<TextBox>(sell, "txtTotal").Text);
             TestSupport.Get<TextBox>(sell, "txtGetMoney").Text = "10";
-            Assert.Equal("7", TestSupport.Get<TextBox>(sell, "txtRemain").Text);
+            Assert.Equal("4", TestSupport.Get<TextBox>(sell, "txtRemain").Text);
             using (AutoAnswer answer = new AutoAnswer())
             {
                 TestSupport.Call(sell, "btnOKBuy_Click", sell, EventArgs.Empty);
@@ -147,7 +149,7 @@ namespace MarketServer.Tests
             Assert.Equal(1, GoodsInfoManager.GetGoodsInfoById(cola).GiNumber);
             DataTable records = SellRecordManager.GetSellRecord(DateTime.Today.ToString("yyyy-MM-dd"), DateTime.Today.AddDays(1).ToString("yyyy-MM-dd"));
             Assert.Equal(1, records.Rows.Count);
-            Assert.Equal(3.0, records.Rows[0]["srTotal"]);
+            Assert.Equal(6.0, records.Rows[0]["srTotal"]);
             Assert.Equal(0, TestSupport.Get<DataGridView>(sell, "dgvBuyList").RowCount);
         }
 
