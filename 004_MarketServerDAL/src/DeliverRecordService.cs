@@ -34,9 +34,8 @@ namespace MarketServer.DAL
 
         public static System.Data.DataTable GetDeliverRecordOrderBy(int wID)
         {
-            // Gives totals per goods item for one waiter. drPrice is summed too, so two records
-            // priced 5 and 6 show 11.
-            string sql = "SELECT deliverRecord.giID,sum(deliverRecord.drPrice),sum(deliverRecord.drNumber),sum(deliverRecord.drTotal),waiter.wName FROM (waiter INNER JOIN deliverRecord ON waiter.wID = deliverRecord.wID) where waiter.wID=@WID GROUP BY deliverRecord.giID,waiter.wName";
+            // Gives totals per goods item for one waiter, with the item's unit price.
+            string sql = "SELECT deliverRecord.giID,max(deliverRecord.drPrice),sum(deliverRecord.drNumber),sum(deliverRecord.drTotal),waiter.wName FROM (waiter INNER JOIN deliverRecord ON waiter.wID = deliverRecord.wID) where waiter.wID=@WID GROUP BY deliverRecord.giID,waiter.wName";
             OleDbParameter[] dBParameterArray1 = new OleDbParameter[] { new OleDbParameter("@WID", wID) };
             return DBHelper.GetDataTable(sql, dBParameterArray1);
         }

@@ -116,6 +116,12 @@ namespace MarketServer.UI
             {
                 return null;
             }
+            if (!double.TryParse(txtGiPrice.Text.Trim(), out double giPrice))
+            {
+                MessageBox.Show("请输入正确的商品售价！", "系统提示", MessageBoxButtons.OK, MessageBoxIcon.Warning);
+                txtGiPrice.Focus();
+                return null;
+            }
             // 库存只由进货、销售和送货改变，修改商品时保留原库存
             long giNumber = id == 0 ? 0 : GoodsInfoManager.GetGoodsInfoById(id).GiNumber;
             return GoodsInfoManager.AddOrUpdateGoodsInfo(new GoodsInfo
@@ -123,7 +129,7 @@ namespace MarketServer.UI
                 GiId = id,
                 GtId = CurrentTypeId,
                 GiName = txtGiName.Text.Trim(),
-                GiPrice = Convert.ToDouble(txtGiPrice.Text.Trim()),
+                GiPrice = giPrice,
                 GiNumber = giNumber,
                 GiUnit = txtGiUnit.Text.Trim(),
                 GiPic = txtGiPic.Text.Trim()

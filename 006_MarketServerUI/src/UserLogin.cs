@@ -160,7 +160,8 @@ namespace MarketServer.UI
     {
       PictureBox pictureBox = (PictureBox)sender;
 
-      if (pictureBox.BorderStyle == BorderStyle.None)
+      // 边框随鼠标是否在图片上而定，重复的进入或离开事件不再改变它
+      if (pictureBox.Bounds.Contains(pictureBox.Parent.PointToClient(Control.MousePosition)))
         pictureBox.BorderStyle = BorderStyle.FixedSingle;
       else
         pictureBox.BorderStyle = BorderStyle.None;

@@ -76,6 +76,9 @@ namespace MarketServer.Tests
             Type(dialog, "txtGtName", "零食");
             TestSupport.Call(dialog, "btnAddType_Click", dialog, EventArgs.Empty);
             Type(dialog, "txtGiName", "可乐");
+            Type(dialog, "txtGiPrice", ".");
+            Click(dialog, "btnAdd_Click");
+            Assert.Equal(0, GoodsInfoManager.GetGoodsIdByGoodsName("可乐"));
             Type(dialog, "txtGiPrice", "3");
             Click(dialog, "btnAdd_Click");
             int cola = GoodsInfoManager.GetGoodsIdByGoodsName("可乐");
@@ -93,7 +96,7 @@ namespace MarketServer.Tests
             Select(dialog, 0);
             Click(dialog, "btnDelete_Click");
             Assert.Null(GoodsInfoManager.GetGoodsInfoById(cola));
-            Assert.Equal(new[] { "增加商品类型成功！", "增加商品类型成功！", "增加商品成功！", "修改商品成功！", "确认要删除吗？", "删除商品类型成功！", "确认要删除吗？", "删除成功！" }, answer.Messages);
+            Assert.Equal(new[] { "增加商品类型成功！", "增加商品类型成功！", "请输入正确的商品售价！", "增加商品成功！", "修改商品成功！", "确认要删除吗？", "删除商品类型成功！", "确认要删除吗？", "删除成功！" }, answer.Messages);
         }
 
         [Fact]

@@ -121,6 +121,21 @@ namespace MarketServer.Tests
         }
 
         [Fact]
+        public void LoginPictureButtonsBorderFollowsThePointer()
+        {
+            UserLogin login = Open(new UserLogin());
+            PictureBox picture = TestSupport.Get<PictureBox>(login, "pbLogin");
+            // Mono raises MouseLeave and MouseEnter again when a new border re-creates the window.
+            foreach (System.Drawing.Point point in new[] { new System.Drawing.Point(5, 5), new System.Drawing.Point(-1, -1) })
+            {
+                Cursor.Position = login.PointToScreen(picture.Location + new System.Drawing.Size(point));
+                TestSupport.Call(login, "PictureBox_MouseEnterOrMouseLeave", picture, EventArgs.Empty);
+                TestSupport.Call(login, "PictureBox_MouseEnterOrMouseLeave", picture, EventArgs.Empty);
+                Assert.Equal(point.X > 0 ? BorderStyle.FixedSingle : BorderStyle.None, picture.BorderStyle);
+            }
+        }
+
+        [Fact]
         public void MainWindowItemOpensItsScreen()
         {
             AddGoods("可乐", 20);
@@ -181,15 +196,20 @@ namespace MarketServer.Tests
             int cola = AddGoods("可乐", 10);
             UI.DeliverRecord deliver = Open(new UI.DeliverRecord());
             DataGridView grid = TestSupport.Get<DataGridView>(deliver, "dgvGoodsList");
-            grid[5, 0].Value = "3";
             using (AutoAnswer answer = new AutoAnswer())
             {
-                TestSupport.Call(deliver, "btnOKGet_Click", deliver, EventArgs.Empty);
+                // A take of 3 and a return of 1 settle as one sale of 2 at the unit price.
+                foreach (string number in new[] { "3", "-1" })
+                {
+                    grid[5, 0].Value = number;
+                    TestSupport.Call(deliver, "btnOKGet_Click", deliver, EventArgs.Empty);
+                }
                 TestSupport.Call(deliver, "btnOKSell_Click", deliver, EventArgs.Empty);
-                Assert.Equal(new[] { "领货成功或退货成功!", "账目核对完成！" }, answer.Messages);
+                Assert.Equal(new[] { "领货成功或退货成功!", "领货成功或退货成功!", "账目核对完成！" }, answer.Messages);
             }
-            Assert.Equal(7, GoodsInfoManager.GetGoodsInfoById(cola).GiNumber);
-            Assert.Equal(1, SellRecordManager.GetSellRecordCount());
+            Assert.Equal(8, GoodsInfoManager.GetGoodsInfoById(cola).GiNumber);
+            DataRow sale = SellRecordManager.GetSellRecord(DateTime.Today.ToString("yyyy-MM-dd"), DateTime.Today.AddDays(1).ToString("yyyy-MM-dd")).Rows.Cast<DataRow>().Single();
+            Assert.Equal(new object[] { 2, 3.0, 6.0 }, new object[] { Convert.ToInt32(sale["srNumber"]), sale["srPrice"], sale["srTotal"] });
             Assert.Equal(0, DeliverRecordManager.GetDeliverRecordCount());
         }
 
