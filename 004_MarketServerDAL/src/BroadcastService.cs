@@ -14,12 +14,14 @@ namespace MarketServer.DAL
         public static string GetBroadCastContent()
         {
             string sql = "select [text] from BroadCast";
-            OleDbConnection connection = new OleDbConnection(connString);
-            OleDbCommand command = new OleDbCommand(sql, connection);
-            connection.Open();
-            string str2 = Convert.ToString(command.ExecuteScalar());
-            connection.Close();
-            return str2;
+            using (OleDbConnection connection = new OleDbConnection(connString))
+            {
+                OleDbCommand command = new OleDbCommand(sql, connection);
+                connection.Open();
+                string str2 = Convert.ToString(command.ExecuteScalar());
+                connection.Close();
+                return str2;
+            }
         }
 
         public static int UpdateBroadCastContent(string content)
@@ -27,14 +29,16 @@ namespace MarketServer.DAL
             // There is no where clause, so every row gets the same text. On an empty table nothing
             // is stored and 0 is returned.
             string sql = "update BroadCast set [text]=@Text";
-            OleDbConnection connection = new OleDbConnection(connString);
-            OleDbCommand command = new OleDbCommand(sql, connection);
-            // Null is stored as an empty string.
-            command.Parameters.AddWithValue("@Text", content ?? string.Empty);
-            connection.Open();
-            int num = command.ExecuteNonQuery();
-            connection.Close();
-            return num;
+            using (OleDbConnection connection = new OleDbConnection(connString))
+            {
+                OleDbCommand command = new OleDbCommand(sql, connection);
+                // Null is stored as an empty string.
+                command.Parameters.AddWithValue("@Text", content ?? string.Empty);
+                connection.Open();
+                int num = command.ExecuteNonQuery();
+                connection.Close();
+                return num;
+            }
         }
     }
 }

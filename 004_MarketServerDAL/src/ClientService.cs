@@ -21,22 +21,24 @@ namespace MarketServer.DAL
             try
             {
                 string sql = "insert into goodsList(glId,glTypeSort,glType,glName,glPrice,glUnit,glPic,glSort)Values(@GlId,GlTypeSort,@GlType,@GlName,@GlPrice,@GlUnit,@GlPic,@GlSort)";
-                OleDbConnection connection = new OleDbConnection(connString);
-                OleDbCommand command = new OleDbCommand(sql, connection);
-                // OleDb binds parameters by position, not by name, so these Add calls must stay in
-                // the same order as the column list of the insert.
-                command.Parameters.Add("@GlId", OleDbType.Integer).Value = goodsList.GlId;
-                command.Parameters.Add("@GlTypeSort", OleDbType.Integer).Value = goodsList.GlTypeSort;
-                command.Parameters.Add("@GlType", OleDbType.LongVarChar, 10).Value = goodsList.GlType;
-                command.Parameters.Add("@GlName", OleDbType.LongVarChar, 30).Value = goodsList.GlName;
-                command.Parameters.Add("@GlPrice", OleDbType.Double).Value = goodsList.GlPrice;
-                command.Parameters.Add("@GlUnit", OleDbType.LongVarChar, 2).Value = goodsList.GlUnit;
-                command.Parameters.Add("@GlPic", OleDbType.LongVarWChar, 0x23).Value = goodsList.GlPic;
-                command.Parameters.Add("@GlSort", OleDbType.Integer).Value = goodsList.GlSort;
-                connection.Open();
-                int num = command.ExecuteNonQuery();
-                connection.Close();
-                return num;
+                using (OleDbConnection connection = new OleDbConnection(connString))
+                {
+                    OleDbCommand command = new OleDbCommand(sql, connection);
+                    // OleDb binds parameters by position, not by name, so these Add calls must stay
+                    // in the same order as the column list of the insert.
+                    command.Parameters.Add("@GlId", OleDbType.Integer).Value = goodsList.GlId;
+                    command.Parameters.Add("@GlTypeSort", OleDbType.Integer).Value = goodsList.GlTypeSort;
+                    command.Parameters.Add("@GlType", OleDbType.LongVarChar, 10).Value = goodsList.GlType;
+                    command.Parameters.Add("@GlName", OleDbType.LongVarChar, 30).Value = goodsList.GlName;
+                    command.Parameters.Add("@GlPrice", OleDbType.Double).Value = goodsList.GlPrice;
+                    command.Parameters.Add("@GlUnit", OleDbType.LongVarChar, 2).Value = goodsList.GlUnit;
+                    command.Parameters.Add("@GlPic", OleDbType.LongVarWChar, 0x23).Value = goodsList.GlPic;
+                    command.Parameters.Add("@GlSort", OleDbType.Integer).Value = goodsList.GlSort;
+                    connection.Open();
+                    int num = command.ExecuteNonQuery();
+                    connection.Close();
+                    return num;
+                }
             }
             catch (Exception exception)
             {
@@ -53,21 +55,23 @@ namespace MarketServer.DAL
             try
             {
                 string sql = "insert into recdGoods (rgid,rgcomname,rgcontact,rggoodsname,rgprice,rgunit,rgpic)values(@rgid,@rgcomname,@rgcontact,@rggoodsname,@rgprice,@rgunit,@rgpic)";
-                OleDbConnection connection = new OleDbConnection(connString);
-                OleDbCommand command = new OleDbCommand(sql, connection);
-                // Binding is positional here too, so this order must match the values list of the
-                // insert.
-                command.Parameters.Add("@rgid", OleDbType.Integer).Value = goodsList.RgId;
-                command.Parameters.Add("@rgcomname", OleDbType.LongVarChar, 30).Value = goodsList.RgComName;
-                command.Parameters.Add("@rgcontact", OleDbType.LongVarChar, 20).Value = goodsList.RgContact;
-                command.Parameters.Add("@rggoodsname", OleDbType.LongVarChar, 30).Value = goodsList.rgGoodsName;
-                command.Parameters.Add("@rgprice", OleDbType.Double).Value = goodsList.RgPrice;
-                command.Parameters.Add("@rgunit", OleDbType.LongVarChar, 2).Value = goodsList.RgUnit;
-                command.Parameters.Add("@rgpic", OleDbType.LongVarWChar, 0x23).Value = goodsList.RgPic;
-                connection.Open();
-                int num = command.ExecuteNonQuery();
-                connection.Close();
-                return num;
+                using (OleDbConnection connection = new OleDbConnection(connString))
+                {
+                    OleDbCommand command = new OleDbCommand(sql, connection);
+                    // Binding is positional here too, so this order must match the values list of
+                    // the insert.
+                    command.Parameters.Add("@rgid", OleDbType.Integer).Value = goodsList.RgId;
+                    command.Parameters.Add("@rgcomname", OleDbType.LongVarChar, 30).Value = goodsList.RgComName;
+                    command.Parameters.Add("@rgcontact", OleDbType.LongVarChar, 20).Value = goodsList.RgContact;
+                    command.Parameters.Add("@rggoodsname", OleDbType.LongVarChar, 30).Value = goodsList.rgGoodsName;
+                    command.Parameters.Add("@rgprice", OleDbType.Double).Value = goodsList.RgPrice;
+                    command.Parameters.Add("@rgunit", OleDbType.LongVarChar, 2).Value = goodsList.RgUnit;
+                    command.Parameters.Add("@rgpic", OleDbType.LongVarWChar, 0x23).Value = goodsList.RgPic;
+                    connection.Open();
+                    int num = command.ExecuteNonQuery();
+                    connection.Close();
+                    return num;
+                }
             }
             catch (Exception exception)
             {
@@ -85,12 +89,14 @@ namespace MarketServer.DAL
             try
             {
                 string sql = "delete from GoodsList ";
-                OleDbConnection connection = new OleDbConnection(connString);
-                OleDbCommand command = new OleDbCommand(sql, connection);
-                connection.Open();
-                int num = command.ExecuteNonQuery();
-                connection.Close();
-                return num;
+                using (OleDbConnection connection = new OleDbConnection(connString))
+                {
+                    OleDbCommand command = new OleDbCommand(sql, connection);
+                    connection.Open();
+                    int num = command.ExecuteNonQuery();
+                    connection.Close();
+                    return num;
+                }
             }
             catch (Exception exception)
             {
@@ -108,12 +114,14 @@ namespace MarketServer.DAL
             try
             {
                 string sql = "delete from recdGoods ";
-                OleDbConnection connection = new OleDbConnection(connString);
-                OleDbCommand command = new OleDbCommand(sql, connection);
-                connection.Open();
-                int num = command.ExecuteNonQuery();
-                connection.Close();
-                return num;
+                using (OleDbConnection connection = new OleDbConnection(connString))
+                {
+                    OleDbCommand command = new OleDbCommand(sql, connection);
+                    connection.Open();
+                    int num = command.ExecuteNonQuery();
+                    connection.Close();
+                    return num;
+                }
             }
             catch (Exception exception)
             {
@@ -132,12 +140,14 @@ namespace MarketServer.DAL
             try
             {
                 string sql = $"select distinct glName from GoodsList where glID={glID}";
-                OleDbConnection connection = new OleDbConnection(connString);
-                OleDbCommand command = new OleDbCommand(sql, connection);
-                connection.Open();
-                string str2 = Convert.ToString(command.ExecuteScalar());
-                connection.Close();
-                return str2;
+                using (OleDbConnection connection = new OleDbConnection(connString))
+                {
+                    OleDbCommand command = new OleDbCommand(sql, connection);
+                    connection.Open();
+                    string str2 = Convert.ToString(command.ExecuteScalar());
+                    connection.Close();
+                    return str2;
+                }
             }
             catch (Exception exception)
             {

@@ -41,7 +41,10 @@ namespace MarketServer.DAL
                         break;
                 }
 
-                PackageClientData();
+                if (!PackageClientData())
+                {
+                    return "更新客户端数据时失败!";
+                }
                 return null;
             }
             catch (Exception ex)
@@ -76,6 +79,7 @@ namespace MarketServer.DAL
             catch (Exception ex)
             {
                 ClassLogService.LogError("向共享文件中复制数据时", ex);
+                throw;
             }
         }
         /// <summary>
@@ -123,6 +127,7 @@ namespace MarketServer.DAL
             catch (Exception ex)
             {
                 ClassLogService.LogError("向客户端文件中复制数据时", ex);
+                throw;
             }
         }
         /// <summary>
@@ -244,6 +249,7 @@ namespace MarketServer.DAL
                     process1.StartInfo = startInfo1;
                     process1.Start();
                     process1.WaitForExit();
+                    process1.Dispose();
                 }
             }
             catch

@@ -40,9 +40,10 @@ namespace MarketServer.DAL
         static string connString = @"Provider=Microsoft.Jet.OLEDB.4.0;Data Source=|DataDirectory|\Data\SMDB.mdb;User ID=admin;Password=;Jet OLEDB:Database Password=<database-password>;Persist Security Info=True";
 
         /// <summary>
-        /// 连接对象
+        /// 连接对象，每个线程一个，同时到来的请求不会关闭彼此的连接
         /// </summary>
-        static OleDbConnection Conn = null;
+        [ThreadStatic]
+        static OleDbConnection Conn;
         /// <summary>
         /// 执行sql语句返回OleDbCommand对象
         /// </summary>
@@ -98,6 +99,7 @@ namespace MarketServer.DAL
             catch (Exception ex)
             {
                 ClassLogService.LogError("执行sql语句返回OleDbDataReader对象::" + Conn.State.ToString(), ex);
+                Conn.Dispose();
                 return null;
             }
         }
@@ -126,6 +128,7 @@ namespace MarketServer.DAL
             catch (Exception ex)
             {
                 ClassLogService.LogError(string.Format("执行sql语句返回单行单列值::连接对象：{0}——执行的Sql语句：{1}", Conn.State.ToString(), sql), ex);
+                Conn.Dispose();
                 return null;
             }
         }
@@ -147,6 +150,7 @@ namespace MarketServer.DAL
             catch (Exception ex)
             {
                 ClassLogService.LogError(string.Format("执行增、删、改返回受影响的行数::连接对象：{0}——执行的Sql语句：{1}", Conn.State.ToString(), sql),ex);
+                Conn.Dispose();
                 return 0;
             }
 
@@ -172,6 +176,7 @@ namespace MarketServer.DAL
             catch (Exception ex)
             {
                 ClassLogService.LogError(string.Format("根据sql返回DataTable::连接对象：{0}——执行的Sql语句：{1}", Conn.State.ToString(), sql),ex);
+                Conn.Dispose();
                 return null;
             }
         }

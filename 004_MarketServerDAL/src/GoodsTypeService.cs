@@ -72,8 +72,8 @@ namespace MarketServer.DAL
         }
 
         /// <summary>
-        /// If the scalar comes back as DBNull, as max does over an empty table, Convert.ToInt32
-        /// throws instead of returning 0.
+        /// Max over an empty table gives DBNull, which GetScalar returns as null, so
+        /// Convert.ToInt32 gives 0.
         /// </summary>
         public static int GetGoodsTypeMaxSort()
         {

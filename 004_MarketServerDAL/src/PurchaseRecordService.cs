@@ -173,9 +173,8 @@ namespace MarketServer.DAL
                 }
                 reader.Close();
             }
-            // Guards the no-purchase case where both sums are 0 and division would give NaN; a
-            // zero quantity with a nonzero total still divides.
-            if (purPrice == 0)
+            // A zero quantity, as when nothing was bought, gives 0 instead of NaN or infinity.
+            if (purNumber == 0)
             {
                 return 0;
             }

@@ -87,8 +87,9 @@ namespace MarketServer.DAL
             {
                 case "week":
                    // Subtracting one day before taking the week number moves each day back a day,
-                   // so weeks group one day later than the default week start.
-                   sql = @"select datepart('ww', srTime-1) AS [按周统计],sum(srTotal) AS [销售总金额] from sellRecord  where srTime between @StartTime  and @EndTime group by datepart('ww', srTime-1);";
+                   // so weeks group one day later than the default week start. Grouping also by
+                   // the year keeps the same week of different years apart.
+                   sql = @"select datepart('ww', srTime-1) AS [按周统计],sum(srTotal) AS [销售总金额] from sellRecord  where srTime between @StartTime  and @EndTime group by datepart('ww', srTime-1), Year(srTime-1);";
                    parameters = new OleDbParameter[] { DateParameter("@StartTime", startTime), DateParameter("@EndTime", endTime) };
                    
                     break;

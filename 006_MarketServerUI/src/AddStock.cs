@@ -35,14 +35,14 @@ namespace MarketServer.UI
         public AddStock()
         {
             InitializeComponent();
-            // The numeric key filter for txtRealCosts is only hooked up in this constructor. The
-            // constructor that takes a DataTable does not hook it up.
+            // Both constructors hook up the numeric key filter for txtRealCosts.
             txtRealCosts.KeyPress+=new KeyPressEventHandler(Common.DoubleNumberTextBox_KeyPress);
         }
 
         public AddStock(DataTable dtSuplier)
         {
             InitializeComponent();
+            txtRealCosts.KeyPress+=new KeyPressEventHandler(Common.DoubleNumberTextBox_KeyPress);
             // This supplier source is replaced in Load by GetAllSupplierName.
             cbSupplierName.DataSource = dtSuplier;
         }
@@ -142,6 +142,8 @@ namespace MarketServer.UI
             int result = 0;//表示添加一条记录的返回值
             int rows = 0;//统计受影响的行数
             int errorCount = 0;//进货失败记数器
+            double errorCosts = 0;//进货失败的商品金额(含其他费用)
+            double errorOtherCosts = 0;//进货失败的商品其他费用
 
             for (int i = 0; i < dgvGoodsInfo.RowCount; i++)
             {
@@ -178,17 +180,26 @@ namespace MarketServer.UI
                     else
                     {
                         errorCount++;
+                        errorCosts += pr.PrTotal + pr.PrOtherPrice;
+                        errorOtherCosts += pr.PrOtherPrice;
                     }
                 }
                 #endregion
             }
 
             // The purchase total is written only if at least one line succeeded. Its amounts come
-            // from the summary text boxes, not from the saved rows.
+            // from the summary text boxes, less the amounts of the lines that failed.
             if (rows > 0)
             {
-                PurchaseRecordManager.AddPurechaseTotal(txtOtherCosts.Text.Trim(), txtOriginalCosts.Text.Trim(), txtRealCosts.Text.Trim(), Common.admin.AId, Convert.ToInt32(cbSupplierName.SelectedValue), txtSupplierTime.Text);
-                MessageBox.Show("进货成功！", "系统提示", MessageBoxButtons.OK, MessageBoxIcon.Warning);
+                string otherCosts = txtOtherCosts.Text.Trim(), originalCosts = txtOriginalCosts.Text.Trim(), realCosts = txtRealCosts.Text.Trim();
+                if (errorCount > 0)
+                {
+                    otherCosts = (Convert.ToDouble(otherCosts) - errorOtherCosts).ToString();
+                    originalCosts = (Convert.ToDouble(originalCosts) - errorCosts).ToString();
+                    realCosts = (Convert.ToDouble(realCosts) - errorCosts).ToString();
+                }
+                PurchaseRecordManager.AddPurechaseTotal(otherCosts, originalCosts, realCosts, Common.admin.AId, Convert.ToInt32(cbSupplierName.SelectedValue), txtSupplierTime.Text);
+                MessageBox.Show(errorCount > 0 ? string.Format("进货成功！其中{0}种商品进货失败！", errorCount) : "进货成功！", "系统提示", MessageBoxButtons.OK, MessageBoxIcon.Warning);
                 if (type > 0)
                 {
                     Common.UpateClientData(type);

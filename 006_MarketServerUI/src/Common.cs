@@ -330,7 +330,10 @@ namespace MarketServer.UI
             if (File.Exists(imagePath))
             {
                 FileStream fs = new FileStream(imagePath, FileMode.Open, FileAccess.Read);
-                Image img = Image.FromStream(fs);
+                // 复制一份图片，流关闭后仍可绘制和保存
+                Image source = Image.FromStream(fs);
+                Image img = new Bitmap(source);
+                source.Dispose();
                 // 这里一定要先关闭，再释放，不然会释放不了。
                 fs.Close();
                 fs.Dispose();
@@ -435,7 +438,10 @@ namespace MarketServer.UI
             LinearGradientBrush lgbrush = new LinearGradientBrush(new Rectangle(0, 0, bmp.Width, bmp.Height), Color.Blue, Color.Blue, 1.2f, true);
             g.FillRectangle(Brushes.WhiteSmoke, 0, 0, myWidth, myHeight);
             Brush dBrush = new SolidBrush(Color.Blue);
-            g.DrawRectangle(new System.Drawing.Pen(Color.Blue), 0, 0, bmp.Width - 1, bmp.Height - 1);
+            using (System.Drawing.Pen border = new System.Drawing.Pen(Color.Blue))
+            {
+                g.DrawRectangle(border, 0, 0, bmp.Width - 1, bmp.Height - 1);
+            }
             System.Drawing.Pen p1 = new System.Drawing.Pen(lgbrush, 1);
             int i = 100;
             int interval = 0;
@@ -550,15 +556,24 @@ namespace MarketServer.UI
                 // text goes 20 px above that top.
                 g.FillRectangle(mybrush, i, (366 - every[k] * 26 / 10), 20, (every[k] * 26 / 10));
                 g.DrawString(dataTable.Rows[k][1].ToString(), minFont, Brushes.Red, i, 366 - every[k] * 26 / 10 - 20);
+                mybrush.Dispose();
                 i += 40;
             }
+            //释放绘图对象
+            p.Dispose();
+            p1.Dispose();
+            dBrush.Dispose();
+            lgbrush.Dispose();
+            maxFont.Dispose();
+            minFont.Dispose();
+            g.Dispose();
             return bmp;
         }
 
         /// <summary>
         /// Without an Excel ProgID registered, the grid is written as tab-separated text in the
-        /// system ANSI code page. With one, Excel builds the workbook. Exceptions are only logged,
-        /// so lblMsg keeps its in-progress text.
+        /// system ANSI code page. With one, Excel builds the workbook. An exception is logged and
+        /// lblMsg tells of the failure.
         /// </summary>
         internal static void ExportToExcel(DataGridView dgvExcel, Label lblMsg)
         {
@@ -586,36 +601,37 @@ namespace MarketServer.UI
                 //没装excel运行
                 if (objType == null)
                 {
-                    Stream myStream;
-                    myStream = sfd.OpenFile();
-                    StreamWriter sw = new StreamWriter(myStream, Encoding.GetEncoding(0));
-                    string str = "";
-                    //写标题
-                    for (int i = 0; i < dgvExcel.ColumnCount; i++)
+                    using (Stream myStream = sfd.OpenFile())
+                    using (StreamWriter sw = new StreamWriter(myStream, Encoding.GetEncoding(0)))
                     {
-                        if (i > 0)
+                        string str = "";
+                        //写标题
+                        for (int i = 0; i < dgvExcel.ColumnCount; i++)
                         {
-                            str += "\t";
-                        }
-                        str += dgvExcel.Columns[i].HeaderText;
-                    }
-                    sw.WriteLine(str);
-                    //写内容
-                    for (int j = 0; j < dgvExcel.Rows.Count; j++)
-                    {
-                        string tempStr = "";
-                        for (int k = 0; k < dgvExcel.Columns.Count; k++)
-                        {
-                            if (k > 0)
+                            if (i > 0)
                             {
-                                tempStr += "\t";
+                                str += "\t";
                             }
-                            tempStr += Convert.ToString(dgvExcel.Rows[j].Cells[k].Value);
+                            str += dgvExcel.Columns[i].HeaderText;
                         }
-                        sw.WriteLine(tempStr);
+                        sw.WriteLine(str);
+                        //写内容
+                        for (int j = 0; j < dgvExcel.Rows.Count; j++)
+                        {
+                            string tempStr = "";
+                            for (int k = 0; k < dgvExcel.Columns.Count; k++)
+                            {
+                                if (k > 0)
+                                {
+                                    tempStr += "\t";
+                                }
+                                tempStr += Convert.ToString(dgvExcel.Rows[j].Cells[k].Value);
+                            }
+                            sw.WriteLine(tempStr);
+                        }
+                        sw.Close();
+                        myStream.Close();
                     }
-                    sw.Close();
-                    myStream.Close();
                 }
 
                 //安装了excel运行
@@ -649,10 +665,10 @@ namespace MarketServer.UI
                     {
                         for (int y = 0; y < dgvExcel.Columns.Count; y++)
                         {
-                            if (dgvExcel[y, x - 1].ValueType == typeof(decimal))
+                            if (dgvExcel[y, x - 1].ValueType == typeof(decimal) && dgvExcel[y, x - 1].Value is decimal)
                             {
-                                // Decimal columns are written as zh-CN currency text with two
-                                // decimals, not as numbers.
+                                // Decimal cells are written as zh-CN currency text with two
+                                // decimals, not as numbers; an empty one as empty text.
                                 j[x, y] = ((decimal)dgvExcel[y, x - 1].Value).ToString("C2", CultureInfo.CreateSpecificCulture("zh-CN"));
                             }
                             else
@@ -696,6 +712,7 @@ namespace MarketServer.UI
             catch (Exception ex)
             {
                 ClassLogManager.LogError("导出当前页DataGridView中的数据到Excel中", ex);
+                lblMsg.Text = "提示：导出记录失败！";
             }
         }
 
@@ -724,8 +741,8 @@ namespace MarketServer.UI
                     {
                         case "Number":
                             {
-                                // Negative counts fall back to 10.
-                                if ((Convert.ToInt32(xmlE.InnerText) < 0 || xmlE.InnerText == ""))
+                                // Empty or negative counts fall back to 10.
+                                if ((xmlE.InnerText == "" || Convert.ToInt32(xmlE.InnerText) < 0))
                                 {
                                     xmlE.InnerText = "10";
                                 }
@@ -752,9 +769,9 @@ namespace MarketServer.UI
                             }
                         case "Interval":
                             {
-                                // The interval is kept within 1..24, and anything outside falls
-                                // back to 1.
-                                if ((Convert.ToInt32(xmlE.InnerText) < 1 || Convert.ToInt32(xmlE.InnerText) > 24 || xmlE.InnerText == ""))
+                                // The interval is kept within 1..24, and an empty value or anything
+                                // outside falls back to 1.
+                                if ((xmlE.InnerText == "" || Convert.ToInt32(xmlE.InnerText) < 1 || Convert.ToInt32(xmlE.InnerText) > 24))
                                 {
                                     xmlE.InnerText = "1";
                                 }
@@ -837,8 +854,8 @@ namespace MarketServer.UI
 
         /// <summary>
         /// ReplyList is cleared before the file is read, so a failure partway leaves it holding
-        /// only the replies added so far. Interval is saved as typed with no range check; loading
-        /// resets a value outside 1..24 to 1.
+        /// only the replies added so far. An empty interval is saved as 1, any other as typed with
+        /// no range check; loading resets a value outside 1..24 to 1.
         /// </summary>
         internal static void saveServerConfig(ListBox lbReply, TextBox txtNumber, TextBox txtInterval)
         {
@@ -886,6 +903,10 @@ namespace MarketServer.UI
                             }
                         case "Interval":
                             {
+                                if (String.IsNullOrEmpty(txtInterval.Text))
+                                {
+                                    txtInterval.Text = "1";
+                                }
                                 xmlElement.InnerText = txtInterval.Text;
                                 Interval = Convert.ToInt32(txtInterval.Text);
                                 break;
@@ -956,6 +977,7 @@ namespace MarketServer.UI
                         break;
                     }
             }
+            IsRightTime = true;
             if (count == 0)
             {
                 if (nowTime < oldTime)

@@ -427,6 +427,17 @@ namespace MarketServer.UI
             string beginIP = txtBeginIP.Text.Trim();
             string endIP = txtEndIP.Text.Trim();
 
+            // Each address needs a dot and a number after its last dot.
+            int lastSegment;
+            if (beginIP.LastIndexOf(".") < 0 || endIP.LastIndexOf(".") < 0
+                || !int.TryParse(beginIP.Substring(beginIP.LastIndexOf(".") + 1), out lastSegment)
+                || !int.TryParse(endIP.Substring(endIP.LastIndexOf(".") + 1), out lastSegment))
+            {
+                MessageBox.Show("请输入正确的IP地址！", "系统提示", MessageBoxButtons.OK, MessageBoxIcon.Warning);
+                txtBeginIP.Focus();
+                return;
+            }
+
             if (beginIP.Substring(0, beginIP.LastIndexOf(".")) != endIP.Substring(0, endIP.LastIndexOf(".")))
             {
                 MessageBox.Show("IP地址前三段必须相同！例如：【192.168.1.2】和【192.168.1.205】", "系统提示", MessageBoxButtons.OK, MessageBoxIcon.Warning);
@@ -484,13 +495,19 @@ namespace MarketServer.UI
         {
             try
             {
-                string beginIP = txtBeginIP.Text.Trim();
-                string endIP = txtEndIP.Text.Trim();
+                // The text boxes belong to the UI thread, so they are read through Invoke.
+                string beginIP = null, endIP = null, cNumFirst = null;
+                Invoke(new MethodInvoker(delegate()
+                {
+                    beginIP = txtBeginIP.Text.Trim();
+                    endIP = txtEndIP.Text.Trim();
+                    cNumFirst = txtCNumFirst.Text.Trim();
+                }));
 
                 int iBeginIP = Convert.ToInt32(beginIP.Substring(beginIP.LastIndexOf(".") + 1));
                 int iEndIP = Convert.ToInt32(endIP.Substring(endIP.LastIndexOf(".") + 1));
 
-                int Cno = Convert.ToInt32(txtCNumFirst.Text.Trim());
+                int Cno = Convert.ToInt32(cNumFirst);
 
                 int failCount = 0;
                 int atId;
@@ -559,8 +576,11 @@ namespace MarketServer.UI
             {
                 // Re-enables the add button however the loop ends, including after a logged
                 // exception. The close handler treats a disabled add button as "adding still in
-                // progress", so this must always run.
-                btnAddComputer.Enabled = true;
+                // progress", so this must always run. The button belongs to the UI thread.
+                btnAddComputer.Invoke(new MethodInvoker(delegate()
+                {
+                    btnAddComputer.Enabled = true;
+                }));
             }
         }
 

@@ -1,5 +1,6 @@
 using System;
 using System.Collections;
+using System.Collections.Generic;
 using System.Data;
 using System.Drawing;
 using System.Windows.Forms;
@@ -51,6 +52,7 @@ namespace MarketServer.UI
             int index = 0;
             int normalTotal = 0;
             int errorTotal = 0;
+            errorRows.Clear();
             for (int i = 0; i < dgvGoodsList.RowCount; i++)
             {
                 // Only rows with a quantity entered are saved. Rows the user left blank or that
@@ -74,14 +76,16 @@ namespace MarketServer.UI
                     else
                     {
                         errorTotal += 1;
+                        errorRows.Add(i);
                     }
                 }
             }
 
             if (normalTotal > 0)
             {
-                // Stock is adjusted only when at least one record was saved. It reads the same
-                // quantity cells, so it must run before GetGoodsInfo reloads and empties the grid.
+                // Stock is adjusted only when at least one record was saved, and only for the saved
+                // rows. It reads the same quantity cells, so it must run before GetGoodsInfo
+                // reloads and empties the grid.
                 UpdateGoodsNum();
                 MessageBox.Show("领货成功或退货成功!", "系统提示", MessageBoxButtons.OK, MessageBoxIcon.Warning);
                 GetGoodsInfo();
@@ -98,13 +102,18 @@ namespace MarketServer.UI
         }
 
         /// <summary>
+        /// 领货或退货记录保存失败的行，其库存不改
+        /// </summary>
+        private List<int> errorRows = new List<int>();
+
+        /// <summary>
         /// 根据领货数量修改相应商品的库存
         /// </summary>
         private void UpdateGoodsNum()
         {
             for (int i = 0; i < dgvGoodsList.RowCount; i++)
             {
-                if (!string.IsNullOrEmpty(Convert.ToString(dgvGoodsList[5, i].Value)))
+                if (!string.IsNullOrEmpty(Convert.ToString(dgvGoodsList[5, i].Value)) && !errorRows.Contains(i))
                 {
                     int giId = Convert.ToInt32(dgvGoodsList[0, i].Value);
                     long LingTuiTotal = Convert.ToInt64(dgvGoodsList[5, i].Value);//领货或者退货数量

@@ -197,9 +197,6 @@ namespace MarketServer.UI
                 {
                     //重新获取所有商品信息
                     this.GetAllGoodsInfo();
-                    // After a sale the basket is empty, so the index points to where the next
-                    // added row will be.
-                    this.BuyListCurrentRowIndex = 0;
                 }
                 else if (failCount > 0)//记录插入数据库失败
                 {
@@ -207,8 +204,9 @@ namespace MarketServer.UI
                 }
 
                 // The basket is cleared whatever the outcome, including rows that failed or were
-                // skipped.
+                // skipped, so the index points to where the next added row will be.
                 this.dgvBuyList.Rows.Clear();//清空已选商品列表
+                this.BuyListCurrentRowIndex = 0;
                 //修改售完商品状态
                 if (isRequireUpdataClient)
                 {

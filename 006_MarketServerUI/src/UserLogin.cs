@@ -209,8 +209,9 @@ namespace MarketServer.UI
 			//初始化密码文本框
 			txtPassword.Text = "";
 
-			//设置窗口背景图片
-			BackgroundImage = Resources.LoginBackImage;
+			//设置窗口背景图片，只取一次，不在每次显示时新建
+			if (BackgroundImage == null)
+				BackgroundImage = Resources.LoginBackImage;
 
 		}
 

@@ -93,5 +93,14 @@ namespace MarketServer.Tests
             Assert.Contains("RecPic/chips.png", WaitForArchive());
             Assert.Equal(1, ClientManager.DeleteClientRcdGoods());
         }
+
+        [Fact]
+        public void UpdateWithoutTheArchiverFails()
+        {
+            // An open makes GoodsList.mdb; the folder it points WinRAR at holds no rar.exe.
+            ClientManager.DeleteClientGoods();
+            Registry.SetValue(@"HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows\CurrentVersion\App Paths\WinRAR.exe", "Path", Path.Combine(program, "Data"));
+            Assert.Equal("更新客户端数据时失败!", CommonManager.UpdateClientData(program + "\\", 1));
+        }
     }
 }

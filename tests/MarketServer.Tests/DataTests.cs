@@ -129,6 +129,29 @@ namespace MarketServer.Tests
         }
 
         [Fact]
+        public void TwoThreadsReadAtOnce()
+        {
+            // The UI thread and a worker, such as the client data update, reach the DAL together.
+            AreaTypeManager.GetAreaTypeTypeIdByTypeName("普通区");
+            int wrong = 0;
+            System.Threading.ThreadStart read = () =>
+            {
+                for (int i = 0; i < 300; i++)
+                {
+                    if (AreaTypeManager.GetAreaTypeTypeIdByTypeName("普通区") != 1)
+                    {
+                        System.Threading.Interlocked.Increment(ref wrong);
+                    }
+                }
+            };
+            System.Threading.Thread worker = new System.Threading.Thread(read);
+            worker.Start();
+            read();
+            worker.Join();
+            Assert.Equal(0, wrong);
+        }
+
+        [Fact]
         public void Purchases()
         {
             int cola = AddGoods("可乐", 0);
@@ -162,7 +185,7 @@ namespace MarketServer.Tests
                 new { GiId = tea, Total = 4.0, Time = "2024-01-07 10:00:00" },
                 new { GiId = cola, Total = 6.0, Time = "2024-01-08 10:00:00" },
                 new { GiId = tea, Total = 5.0, Time = "2024-04-15 10:00:00" },
-                new { GiId = cola, Total = 1.0, Time = "2023-12-31 10:00:00" } };
+                new { GiId = cola, Total = 1.0, Time = "2023-01-03 10:00:00" } };
             foreach (var sale in sales)
             {
                 Assert.Equal(1, SellRecordManager.AddSellRecord(new SellRecord { GiId = sale.GiId, SrPrice = 1, SrNumber = 1, SrTotal = sale.Total, AId = 1, SrCustomer = "网吧客户", SrTime = sale.Time }));
@@ -172,6 +195,9 @@ namespace MarketServer.Tests
             Assert.Equal(2, SellRecordManager.GetSellRecord(Year, YearEnd, cola).Rows.Count);
             Assert.Equal(2, SellRecordManager.GetSellRecordByType(Year, YearEnd, GoodsTypeManager.GetTypeIdByTypeName("茶")).Rows.Count);
             Assert.Equal(new Dictionary<string, double> { { "1", 14 }, { "2", 6 }, { "16", 5 } }, Report("week"));
+            // Week 1 of 2023 and of 2024 stay apart.
+            Assert.Equal(new[] { 1.0, 14.0 }, SellRecordManager.GetSellRecord("2023-01-01", YearEnd, "week").Rows.Cast<DataRow>()
+                .Where(r => Convert.ToString(r[0]) == "1").Select(r => Convert.ToDouble(r[1])).OrderBy(t => t));
             Assert.Equal(new Dictionary<string, double> { { "01", 20 }, { "04", 5 } }, Report("month"));
             Assert.Equal(new Dictionary<string, double> { { "Q1", 20 }, { "Q2", 5 } }, Report("quarter"));
             Assert.Equal(new Dictionary<string, double> { { "2023", 1 }, { "2024", 25 } }, Report("year"));

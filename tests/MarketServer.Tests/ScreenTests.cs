@@ -166,6 +166,23 @@ namespace MarketServer.Tests
             Assert.Equal(1, records.Rows.Count);
             Assert.Equal(6.0, records.Rows[0]["srTotal"]);
             Assert.Equal(0, TestSupport.Get<DataGridView>(sell, "dgvBuyList").RowCount);
+
+            // A basket of two that the time check refuses is emptied; Right then selects nothing.
+            AddGoods("绿茶", 3);
+            sell.Close();
+            sell = Open(new NetBarSell());
+            TestSupport.Call(sell, "dgvGoodsInfo_CellClick", sell, new DataGridViewCellEventArgs(0, 0));
+            TestSupport.Call(sell, "dgvGoodsInfo_CellClick", sell, new DataGridViewCellEventArgs(0, 1));
+            TestSupport.Call(sell, "dgvBuyList_CellClick", sell, new DataGridViewCellEventArgs(0, 1));
+            TestSupport.Call(sell, "NetBarSell_KeyDown", sell, new KeyEventArgs(Keys.Left));
+            SellRecordManager.AddSellRecord(new SellRecord { GiId = cola, SrNumber = 1, AId = 1, SrTime = "2099-01-01 00:00:00" });
+            using (AutoAnswer answer = new AutoAnswer())
+            {
+                TestSupport.Call(sell, "btnOKBuy_Click", sell, EventArgs.Empty);
+                Assert.Equal("系统时间有误，请做调整后继续！", answer.Messages.Last());
+            }
+            Assert.Equal(0, TestSupport.Get<DataGridView>(sell, "dgvBuyList").RowCount);
+            TestSupport.Call(sell, "NetBarSell_KeyDown", sell, new KeyEventArgs(Keys.Right));
         }
 
         [Fact]
@@ -217,6 +234,14 @@ namespace MarketServer.Tests
         public void ComputersAreAddedByAnIpRange()
         {
             ComputerManage computers = Open(new ComputerManage());
+            // An address without a dot is refused.
+            TestSupport.Get<TextBox>(computers, "txtBeginIP").Text = "100";
+            TestSupport.Get<TextBox>(computers, "txtEndIP").Text = "101";
+            using (AutoAnswer answer = new AutoAnswer())
+            {
+                TestSupport.Call(computers, "btnAddComputer_Click", computers, EventArgs.Empty);
+                Assert.Equal(new[] { "请输入正确的IP地址！" }, answer.Messages);
+            }
             TestSupport.Get<TextBox>(computers, "txtBeginIP").Text = "10.0.0.1";
             TestSupport.Get<TextBox>(computers, "txtEndIP").Text = "10.0.0.3";
             TestSupport.Get<TextBox>(computers, "txtCNumFirst").Text = "5";
