@@ -29,19 +29,19 @@ namespace MarketServer.BLL
         {
             // Same add-or-update rule as the other managers: WId 0 means insert, otherwise update.
             int result = 0;
-            string mesage = null;
+            string message = null;
             if (waiter.WId == 0)
             {
                 result = AddWaiter(waiter);
                 // A positive result means success; 0 or a negative value gives the failure text.
-                mesage = result > 0 ? "添加服务员成功！" : "添加服务员失败！";
+                message = result > 0 ? "添加服务员成功！" : "添加服务员失败！";
             }
             else
             {
                 result = UpdateWaiter(waiter);
-                mesage = result > 0 ? "修改服务员成功！" : "修改服务员失败！";
+                message = result > 0 ? "修改服务员成功！" : "修改服务员失败！";
             }
-            return mesage;
+            return message;
         }
 
         /// <summary>

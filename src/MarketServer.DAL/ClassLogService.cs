@@ -17,7 +17,7 @@ namespace MarketServer.DAL
         /// </summary>
         public static void LogError(string message, Exception ex)
         {
-            StreamWriter strReader;
+            StreamWriter writer;
             string monthTime = DateTime.Now.ToString("yyyy-MM");
             string savePath = Application.StartupPath + @"\SystemLog";
             if (!Directory.Exists(savePath))
@@ -29,23 +29,23 @@ namespace MarketServer.DAL
             string logFileName = savePath + @"\" + monthTime + "Error.log";
             if (!File.Exists(logFileName))
             {
-                strReader = File.CreateText(logFileName);
+                writer = File.CreateText(logFileName);
             }
             else
             {
-                strReader = File.AppendText(logFileName);
+                writer = File.AppendText(logFileName);
             }
-            strReader.WriteLine(DateTime.Now.ToString("---------------时间：yyyy-MM-dd HH:mm:ss---------------"));
-            strReader.WriteLine("错误来源：" + message);
+            writer.WriteLine(DateTime.Now.ToString("---------------时间：yyyy-MM-dd HH:mm:ss---------------"));
+            writer.WriteLine("错误来源：" + message);
             // A null exception is allowed and writes only the header and source lines.
             if (ex != null)
             {
-                strReader.WriteLine("异常信息：" + "\r\n" + ex.Message);
+                writer.WriteLine("异常信息：" + "\r\n" + ex.Message);
             }
             // Dispose is not in a finally block, so an exception from WriteLine leaves the file
             // handle open until finalization.
-            strReader.Flush();
-            strReader.Dispose();
+            writer.Flush();
+            writer.Dispose();
         }
 
 
@@ -61,7 +61,7 @@ namespace MarketServer.DAL
             // because logging failed.
             try
             {
-                StreamWriter strReader;
+                StreamWriter writer;
                 string monthTime = DateTime.Now.ToString("yyyy-MM");
                 string savePath = Application.StartupPath + @"\SystemLog";
                 if (!Directory.Exists(savePath))
@@ -71,17 +71,17 @@ namespace MarketServer.DAL
                 string logFileName = savePath + @"\" + monthTime + "Login.log";
                 if (!File.Exists(logFileName))
                 {
-                    strReader = File.CreateText(logFileName);
+                    writer = File.CreateText(logFileName);
                 }
                 else
                 {
-                    strReader = File.AppendText(logFileName);
+                    writer = File.AppendText(logFileName);
                 }
                 // No separator is added between the timestamp and text, so callers supply their
                 // own leading space or delimiter.
-                strReader.WriteLine(DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss") + text);
-                strReader.Flush();
-                strReader.Dispose();
+                writer.WriteLine(DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss") + text);
+                writer.Flush();
+                writer.Dispose();
             }
             catch (Exception ex)
             {
@@ -100,24 +100,24 @@ namespace MarketServer.DAL
             // grows without rollover.
             try
             {
-                StreamWriter strReader;
+                StreamWriter writer;
                 string savePath = Application.StartupPath + @"\SystemLog";
                 if (!Directory.Exists(savePath))
                 {
-                    System.IO.Directory.CreateDirectory(savePath);
+                    Directory.CreateDirectory(savePath);
                 }
                 string logFileName = savePath + @"\setupLog";
                 if (!File.Exists(logFileName))
                 {
-                    strReader = File.CreateText(logFileName);
+                    writer = File.CreateText(logFileName);
                 }
                 else
                 {
-                    strReader = File.AppendText(logFileName);
+                    writer = File.AppendText(logFileName);
                 }
-                strReader.WriteLine(DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss") + text);
-                strReader.Flush();
-                strReader.Dispose();
+                writer.WriteLine(DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss") + text);
+                writer.Flush();
+                writer.Dispose();
             }
             catch (Exception ex)
             {

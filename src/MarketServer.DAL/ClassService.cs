@@ -12,15 +12,15 @@ namespace MarketServer.DAL
         /// </summary>
         public static T GetClass<T>(string sql, params OleDbParameter[] sp) where T: IDataBase, new()
         {
-            T local2 = default(T);
+            T t = default(T);
             try
             {
                 using (OleDbDataReader reader = DBHelper.GetReader(sql, sp))
                 {
                     if (reader.Read())
                     {
-                        local2 = new T();
-                        local2.FillWithReader(reader);
+                        t = new T();
+                        t.FillWithReader(reader);
                     }
                 }
             }
@@ -29,7 +29,7 @@ namespace MarketServer.DAL
                 ClassLogService.LogError("获取当前类信息", exception);
                 return default(T);
             }
-            return local2;
+            return t;
         }
     }
 }

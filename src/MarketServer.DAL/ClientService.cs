@@ -32,12 +32,12 @@ namespace MarketServer.DAL
                     command.Parameters.Add("@GlName", OleDbType.LongVarChar, 30).Value = goodsList.GlName;
                     command.Parameters.Add("@GlPrice", OleDbType.Double).Value = goodsList.GlPrice;
                     command.Parameters.Add("@GlUnit", OleDbType.LongVarChar, 2).Value = goodsList.GlUnit;
-                    command.Parameters.Add("@GlPic", OleDbType.LongVarWChar, 0x23).Value = goodsList.GlPic;
+                    command.Parameters.Add("@GlPic", OleDbType.LongVarWChar, 35).Value = goodsList.GlPic;
                     command.Parameters.Add("@GlSort", OleDbType.Integer).Value = goodsList.GlSort;
                     connection.Open();
-                    int num = command.ExecuteNonQuery();
+                    int count = command.ExecuteNonQuery();
                     connection.Close();
-                    return num;
+                    return count;
                 }
             }
             catch (Exception exception)
@@ -66,11 +66,11 @@ namespace MarketServer.DAL
                     command.Parameters.Add("@rggoodsname", OleDbType.LongVarChar, 30).Value = goodsList.rgGoodsName;
                     command.Parameters.Add("@rgprice", OleDbType.Double).Value = goodsList.RgPrice;
                     command.Parameters.Add("@rgunit", OleDbType.LongVarChar, 2).Value = goodsList.RgUnit;
-                    command.Parameters.Add("@rgpic", OleDbType.LongVarWChar, 0x23).Value = goodsList.RgPic;
+                    command.Parameters.Add("@rgpic", OleDbType.LongVarWChar, 35).Value = goodsList.RgPic;
                     connection.Open();
-                    int num = command.ExecuteNonQuery();
+                    int count = command.ExecuteNonQuery();
                     connection.Close();
-                    return num;
+                    return count;
                 }
             }
             catch (Exception exception)
@@ -93,9 +93,9 @@ namespace MarketServer.DAL
                 {
                     OleDbCommand command = new OleDbCommand(sql, connection);
                     connection.Open();
-                    int num = command.ExecuteNonQuery();
+                    int count = command.ExecuteNonQuery();
                     connection.Close();
-                    return num;
+                    return count;
                 }
             }
             catch (Exception exception)
@@ -118,9 +118,9 @@ namespace MarketServer.DAL
                 {
                     OleDbCommand command = new OleDbCommand(sql, connection);
                     connection.Open();
-                    int num = command.ExecuteNonQuery();
+                    int count = command.ExecuteNonQuery();
                     connection.Close();
-                    return num;
+                    return count;
                 }
             }
             catch (Exception exception)
@@ -144,9 +144,9 @@ namespace MarketServer.DAL
                 {
                     OleDbCommand command = new OleDbCommand(sql, connection);
                     connection.Open();
-                    string str2 = Convert.ToString(command.ExecuteScalar());
+                    string name = Convert.ToString(command.ExecuteScalar());
                     connection.Close();
-                    return str2;
+                    return name;
                 }
             }
             catch (Exception exception)

@@ -236,20 +236,20 @@ namespace MarketServer.DAL
 
                     File.Delete(strTargetFileOrFolder);
 
-                    System.Diagnostics.Process process1 = new System.Diagnostics.Process();
-                    System.Diagnostics.ProcessStartInfo startInfo1 = new System.Diagnostics.ProcessStartInfo();
+                    System.Diagnostics.Process process = new System.Diagnostics.Process();
+                    System.Diagnostics.ProcessStartInfo startInfo = new System.Diagnostics.ProcessStartInfo();
 
                     //a 压缩文件包括子目录
                     //-o+ 覆盖已存在的文件
-                    startInfo1.FileName = strRarPath + @"\rar.exe";
-                    startInfo1.Arguments = " a -r -ep1 -o+ " + "\"" + strTargetFileOrFolder + "\"" + " " + "\""
+                    startInfo.FileName = strRarPath + @"\rar.exe";
+                    startInfo.Arguments = " a -r -ep1 -o+ " + "\"" + strTargetFileOrFolder + "\"" + " " + "\""
                                     + strSourceFileOrFolder + "\"";
-                    startInfo1.CreateNoWindow = true;
-                    startInfo1.WindowStyle = System.Diagnostics.ProcessWindowStyle.Hidden;
-                    process1.StartInfo = startInfo1;
-                    process1.Start();
-                    process1.WaitForExit();
-                    process1.Dispose();
+                    startInfo.CreateNoWindow = true;
+                    startInfo.WindowStyle = System.Diagnostics.ProcessWindowStyle.Hidden;
+                    process.StartInfo = startInfo;
+                    process.Start();
+                    process.WaitForExit();
+                    process.Dispose();
                 }
             }
             catch

@@ -46,10 +46,10 @@ namespace MarketServer.DAL
             return DBHelper.GetQuery(sql, sp);
         }
 
-        public static System.Data.DataTable GetAllComputers()
+        public static DataTable GetAllComputers()
         {
             string sql = "SELECT c.cIP, c.cNum, [at].AtName FROM (computer c INNER JOIN AreaType [at] ON c.AtId = [at].AtId)";
-            return DBHelper.GetDataTable(sql, new OleDbParameter[0]);
+            return DBHelper.GetDataTable(sql);
         }
 
         public static int UpdateComputerAreaType(int currentAtId, int AtId)
@@ -80,15 +80,15 @@ namespace MarketServer.DAL
         public static int IsExistComputerNum(string num)
         {
             string sql = "select count(*) from Computer where CNum=@CNum";
-            OleDbParameter[] dBParameterArray1 = new OleDbParameter[] { new OleDbParameter("@CNum", num) };
-            return Convert.ToInt32(DBHelper.GetScalar(sql, dBParameterArray1));
+            OleDbParameter[] sp = new OleDbParameter[] { new OleDbParameter("@CNum", num) };
+            return Convert.ToInt32(DBHelper.GetScalar(sql, sp));
         }
 
         public static int IsExistComputerCIp(string cIP)
         {
             string sql = "select count(*) from Computer where CIP=@CIP";
-            OleDbParameter[] dBParameterArray1 = new OleDbParameter[] { new OleDbParameter("@CIP", cIP) };
-            return Convert.ToInt32(DBHelper.GetScalar(sql, dBParameterArray1));
+            OleDbParameter[] sp = new OleDbParameter[] { new OleDbParameter("@CIP", cIP) };
+            return Convert.ToInt32(DBHelper.GetScalar(sql, sp));
         }
 
         /// <summary>
@@ -98,8 +98,8 @@ namespace MarketServer.DAL
         public static Computer GetComputerById(string clientIP)
         {
             string sql = "select CNum,CIP,atId from Computer where CIP=@CIP";
-            OleDbParameter[] dBParameterArray1 = new OleDbParameter[] { new OleDbParameter("@CIP", clientIP) };
-            return ClassService.GetClass<Computer>(sql, dBParameterArray1);
+            OleDbParameter[] sp = new OleDbParameter[] { new OleDbParameter("@CIP", clientIP) };
+            return ClassService.GetClass<Computer>(sql, sp);
         }
     }
 }

@@ -9,8 +9,7 @@ namespace MarketServer.DAL
     {
         public static int AddDeliverRecord(DeliverRecord deliverRecord)
         {
-            // string.Format with no arguments leaves the text unchanged.
-            string sql = string.Format("insert into deliverRecord (giID,drPrice,drNumber,drTotal,aID,wID,drTime) values (@GiId,@DrPrice,@DrNumber,@DrTotal,@AId,@WId,@DrTime)", new object[0]);
+            string sql = "insert into deliverRecord (giID,drPrice,drNumber,drTotal,aID,wID,drTime) values (@GiId,@DrPrice,@DrNumber,@DrTotal,@AId,@WId,@DrTime)";
             OleDbParameter[] sp = new OleDbParameter[7];
             // The seven parameters follow the order of the values list, because binding is
             // positional.
@@ -24,27 +23,27 @@ namespace MarketServer.DAL
             return DBHelper.GetQuery(sql, sp);
         }
 
-        public static System.Data.DataTable GetAllDeliverRecord(int wID)
+        public static DataTable GetAllDeliverRecord(int wID)
         {
             // Inner joins mean a record whose goods, admin or waiter row is missing is not listed.
             string sql = "select goodsInfo.giName,deliverRecord.drPrice,deliverRecord.drNumber,deliverRecord.drTotal,goodsInfo.giUnit,admin.aName,waiter.wName,deliverRecord.drTime FROM  (admin INNER JOIN (goodsInfo INNER JOIN (waiter INNER JOIN deliverRecord ON deliverRecord.wID = waiter.wID) ON  deliverRecord.giID = goodsInfo.giID) ON deliverRecord.aID = admin.aID) where waiter.wID=@WID;";
-            OleDbParameter[] dBParameterArray1 = new OleDbParameter[] { new OleDbParameter("@WID", wID) };
-            return DBHelper.GetDataTable(sql, dBParameterArray1);
+            OleDbParameter[] sp = new OleDbParameter[] { new OleDbParameter("@WID", wID) };
+            return DBHelper.GetDataTable(sql, sp);
         }
 
-        public static System.Data.DataTable GetDeliverRecordOrderBy(int wID)
+        public static DataTable GetDeliverRecordOrderBy(int wID)
         {
             // Gives totals per goods item for one waiter, with the item's unit price.
             string sql = "SELECT deliverRecord.giID,max(deliverRecord.drPrice),sum(deliverRecord.drNumber),sum(deliverRecord.drTotal),waiter.wName FROM (waiter INNER JOIN deliverRecord ON waiter.wID = deliverRecord.wID) where waiter.wID=@WID GROUP BY deliverRecord.giID,waiter.wName";
-            OleDbParameter[] dBParameterArray1 = new OleDbParameter[] { new OleDbParameter("@WID", wID) };
-            return DBHelper.GetDataTable(sql, dBParameterArray1);
+            OleDbParameter[] sp = new OleDbParameter[] { new OleDbParameter("@WID", wID) };
+            return DBHelper.GetDataTable(sql, sp);
         }
 
         public static int DeleteRecord(int wID)
         {
             // wID is an int, so the interpolated text can hold only digits and a sign.
             string sql = $"delete from deliverRecord where wID={wID}";
-            return DBHelper.GetQuery(sql, new OleDbParameter[0]);
+            return DBHelper.GetQuery(sql);
         }
 
         public static int GetDeliverRecordCount()

@@ -12,20 +12,20 @@ namespace MarketServer.DAL
         {
             // Returns null when no type has this id.
             string sql = "select gtId,gtName,gtSort from goodsType where gtId=@gtId";
-            OleDbParameter[] dBParameterArray1 = new OleDbParameter[] { new OleDbParameter("@gtId", gtId) };
-            return ClassService.GetClass<GoodsType>(sql, dBParameterArray1);
+            OleDbParameter[] sp = new OleDbParameter[] { new OleDbParameter("@gtId", gtId) };
+            return ClassService.GetClass<GoodsType>(sql, sp);
         }
 
         public static List<GoodsType> GetAllGoodsType()
         {
             string sql = "select gtId,gtName,gtSort from goodsType order by gtSort";
-            return ListService.GetListService<GoodsType>(sql, new OleDbParameter[0]);
+            return ListService.GetListService<GoodsType>(sql);
         }
 
         public static DataTable GetAllGoodsTypeReturnDataTable()
         {
             string sql = "select gtId,gtName,gtSort from goodsType order by gtSort";
-            return DBHelper.GetDataTable(sql, new OleDbParameter[0]);
+            return DBHelper.GetDataTable(sql);
         }
 
         public static int AddGoodsType(GoodsType goodsType)
@@ -57,8 +57,8 @@ namespace MarketServer.DAL
         public static int GetTypeIdByTypeName(string typeName)
         {
             string sql = "select gtId from GoodsType where gtName=@GtName";
-            OleDbParameter[] dBParameterArray1 = new OleDbParameter[] { new OleDbParameter("@GtName", typeName) };
-            return Convert.ToInt32(DBHelper.GetScalar(sql, dBParameterArray1));
+            OleDbParameter[] sp = new OleDbParameter[] { new OleDbParameter("@GtName", typeName) };
+            return Convert.ToInt32(DBHelper.GetScalar(sql, sp));
         }
 
         /// <summary>
@@ -67,8 +67,8 @@ namespace MarketServer.DAL
         public static int DeleteGoodsType(int typeId)
         {
             string sql = "delete from goodsType where  gtId=@GtId";
-            OleDbParameter[] dBParameterArray1 = new OleDbParameter[] { new OleDbParameter("@GtId", typeId) };
-            return DBHelper.GetQuery(sql, dBParameterArray1);
+            OleDbParameter[] sp = new OleDbParameter[] { new OleDbParameter("@GtId", typeId) };
+            return DBHelper.GetQuery(sql, sp);
         }
 
         /// <summary>
@@ -78,7 +78,7 @@ namespace MarketServer.DAL
         public static int GetGoodsTypeMaxSort()
         {
             string sql = "select max(gtSort) from goodsType";
-            return Convert.ToInt32(DBHelper.GetScalar(sql, new OleDbParameter[0]));
+            return Convert.ToInt32(DBHelper.GetScalar(sql));
         }
     }
 }

@@ -10,11 +10,11 @@ namespace MarketServer.DAL
         /// The inner join drops price records whose aID has no admin row. All rows share one giID,
         /// so ordering by giID sets no order among them.
         /// </summary>
-        public static System.Data.DataTable GetAllPriceRecord(int giID)
+        public static DataTable GetAllPriceRecord(int giID)
         {
             string sql = "SELECT pr.giID, pr.prPrice, a.aName, pr.prTime FROM (priceRecord pr INNER JOIN admin a ON a.aID = pr.aID) WHERE (pr.giID = @GiID) order by pr.giId desc";
-            OleDbParameter[] dBParameterArray1 = new OleDbParameter[] { new OleDbParameter("@GiID", giID) };
-            return DBHelper.GetDataTable(sql, dBParameterArray1);
+            OleDbParameter[] sp = new OleDbParameter[] { new OleDbParameter("@GiID", giID) };
+            return DBHelper.GetDataTable(sql, sp);
         }
 
         public static int AddPriceRecord(PriceRecord priceRecord)

@@ -33,7 +33,7 @@ namespace MarketServer.DAL
         public static int GetGoodsIdByGoodsName(string goodsName)
         {
             string sql = "select rgID from recdGoods where rgGoodsName=@rgGoodsName";
-            return System.Convert.ToInt32(DBHelper.GetScalar(sql, new OleDbParameter("@rgGoodsName", goodsName)));
+            return Convert.ToInt32(DBHelper.GetScalar(sql, new OleDbParameter("@rgGoodsName", goodsName)));
         }
         /// <summary>
         /// 插入商品信息

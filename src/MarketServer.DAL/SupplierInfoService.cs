@@ -95,7 +95,7 @@ namespace MarketServer.DAL
         /// <returns></returns>
         public static int GetSupplierSiIdBySiName(string siName)
         {
-            string sql = string.Format("select siId from supplierInfo where IsDelete=0 and siName = @SiName", siName);
+            string sql = "select siId from supplierInfo where IsDelete=0 and siName = @SiName";
             return Convert.ToInt32(DBHelper.GetScalar(sql, new OleDbParameter("@SiName", siName)));
         }
     }

@@ -11,10 +11,10 @@ namespace MarketServer.DAL
         /// <summary>
         /// Leaves out soft-deleted waiters (isDelete=1) and lists the newest ids first.
         /// </summary>
-        public static System.Data.DataTable GetAllWaiter()
+        public static DataTable GetAllWaiter()
         {
             string sql = "select wID,wName,wPhone from waiter where isDelete=0 order by wId desc";
-            return DBHelper.GetDataTable(sql, new OleDbParameter[0]);
+            return DBHelper.GetDataTable(sql);
         }
 
         /// <summary>
@@ -23,7 +23,7 @@ namespace MarketServer.DAL
         public static List<Waiter> GetWaiterInfolist()
         {
             string sql = "select wID,wName,wPhone from waiter where isDelete=0 order by wId asc";
-            return ListService.GetListService<Waiter>(sql, new OleDbParameter[0]);
+            return ListService.GetListService<Waiter>(sql);
         }
 
         public static int AddWaiterInfo(Waiter waiter)
@@ -71,16 +71,16 @@ namespace MarketServer.DAL
         public static Waiter GetWaiterInfoByID(int wID)
         {
             string sql = "select wID,wName,wPhone from waiter where wID=@WId";
-            OleDbParameter[] dBParameterArray1 = new OleDbParameter[] { new OleDbParameter("@WId", wID) };
-            return ClassService.GetClass<Waiter>(sql, dBParameterArray1);
+            OleDbParameter[] sp = new OleDbParameter[] { new OleDbParameter("@WId", wID) };
+            return ClassService.GetClass<Waiter>(sql, sp);
         }
 
         public static int GetWaiterIdByName(string wName)
         {
             // Returns 0 when no active waiter has this name.
             string sql = "select wId from waiter where isDelete=0 and wName=@WName";
-            OleDbParameter[] dBParameterArray1 = new OleDbParameter[] { new OleDbParameter("@WName", wName) };
-            return Convert.ToInt32(DBHelper.GetScalar(sql, dBParameterArray1));
+            OleDbParameter[] sp = new OleDbParameter[] { new OleDbParameter("@WName", wName) };
+            return Convert.ToInt32(DBHelper.GetScalar(sql, sp));
         }
 
         /// <summary>

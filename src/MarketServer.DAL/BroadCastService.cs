@@ -18,9 +18,9 @@ namespace MarketServer.DAL
             {
                 OleDbCommand command = new OleDbCommand(sql, connection);
                 connection.Open();
-                string str2 = Convert.ToString(command.ExecuteScalar());
+                string content = Convert.ToString(command.ExecuteScalar());
                 connection.Close();
-                return str2;
+                return content;
             }
         }
 
@@ -35,9 +35,9 @@ namespace MarketServer.DAL
                 // Null is stored as an empty string.
                 command.Parameters.AddWithValue("@Text", content ?? string.Empty);
                 connection.Open();
-                int num = command.ExecuteNonQuery();
+                int count = command.ExecuteNonQuery();
                 connection.Close();
-                return num;
+                return count;
             }
         }
     }
