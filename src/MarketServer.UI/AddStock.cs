@@ -27,9 +27,9 @@ namespace MarketServer.UI
         private int type = 0;
 
         /// <summary>
-        /// 用来限制模拟进货
+        /// 单元格改变时是否重算金额：添加商品行和重算本身写单元格时为false
         /// </summary>
-        private bool conn = false;
+        private bool canRecalculate = false;
         #endregion
 
         public AddStock()
@@ -219,7 +219,7 @@ namespace MarketServer.UI
         /// </summary>
         private void btnAdd_Click(object sender, EventArgs e)
         {
-            conn = false;
+            canRecalculate = false;
             if (!Common.CheckSystemTime("purchase"))
             {
                 return;
@@ -238,10 +238,11 @@ namespace MarketServer.UI
                     for (int i = 0; i < dgvGoodsInfo.RowCount; i++)
                     {
                         // Cell 0 is colGiId. If the item is already in the grid, nothing is added;
-                        // conn is set back to true before returning, so edits still recalculate.
+                        // canRecalculate is set back to true before returning, so edits still
+                        // recalculate.
                         if (dgvGoodsInfo.Rows[i].Cells[0].Value.ToString() == cbGoodsName.SelectedValue.ToString())
                         {
-                            conn = true;
+                            canRecalculate = true;
                             return;
                         }
                     }
@@ -259,7 +260,7 @@ namespace MarketServer.UI
                         // Pictures are loaded from the Pic folder under the application directory,
                         // using the file name stored on the goods item.
                         pbPic.Image = Common.GetImageByPath(Application.StartupPath + @"\Pic\" + g.GiPic);
-                        conn = true;
+                        canRecalculate = true;
                         break;
                     }
                     catch (Exception ex)
@@ -326,7 +327,7 @@ namespace MarketServer.UI
             // Adding a goods row fires CellValueChanged once per cell assignment. btnAdd_Click
             // clears this flag first and sets it only after the row is filled, so totals are not
             // recomputed against a half-filled row.
-            if (!conn)
+            if (!canRecalculate)
             {
                 return;
             }
@@ -339,7 +340,7 @@ namespace MarketServer.UI
                 {
                     // The handler's own writes to the cells must not run it again: Mono raises
                     // CellValueChanged even for an unchanged value, which would never end.
-                    conn = false;
+                    canRecalculate = false;
                     int giNumber = 0;
                     double giBuyPrice = 0;
                     double giOtherPrice = 0;
@@ -414,7 +415,7 @@ namespace MarketServer.UI
                 }
                 finally
                 {
-                    conn = true;
+                    canRecalculate = true;
                 }
             }
         }       

@@ -260,8 +260,7 @@ namespace MarketServer.UI
 
             //打开相应的类
             Type type = Type.GetType("MarketServer.UI." + className);
-            object obj = Activator.CreateInstance(type);
-            Form frm = (Form)obj;
+            Form frm = (Form)Activator.CreateInstance(type);
 
             //显示窗体前先查找已打开窗口,如果已经打过的话
             foreach (Form f in Application.OpenForms)
@@ -386,7 +385,7 @@ namespace MarketServer.UI
                     }
                     if (count > 0 || (rcdTable != null && rcdTable.Count == 0))
                     {
-                        string message = CommonManager.UpdateClientData(Application.StartupPath + "\\", Convert.ToInt32(type));
+                        string message = CommonManager.UpdateClientData(Application.StartupPath + "\\", typeValue);
                         if (!String.IsNullOrEmpty(message))
                         {
                             MessageBox.Show(message, "系统提示", MessageBoxButtons.OK, MessageBoxIcon.Warning);
@@ -456,16 +455,16 @@ namespace MarketServer.UI
             System.Drawing.Pen p = new System.Drawing.Pen(Color.Blue, 2);
             g.DrawLine(p, i - 480, 80, i - 480, 366);
 
-            int j1 = 106;
+            int lineY = 106;
             //画横线
             for (interval = 0; interval < 10; interval++)
             {
                 // Ten grid lines at y = 106, 132, ..., 340, which is 26 px per 10%. The loop
-                // leaves j1 at 366, where the thick x-axis is drawn.
-                g.DrawLine(p1, 60, j1, 540, j1);
-                j1 = j1 + 26;
+                // leaves lineY at 366, where the thick x-axis is drawn.
+                g.DrawLine(p1, 60, lineY, 540, lineY);
+                lineY = lineY + 26;
             }
-            g.DrawLine(p, 60, j1, 540, j1);
+            g.DrawLine(p, 60, lineY, 540, lineY);
 
             i = 60;
             // For "best", the axis shows 1-based sequence numbers and the list box carries the
@@ -523,14 +522,14 @@ namespace MarketServer.UI
             g.DrawString("销售百分比(销售金额单位：元)", minFont, Brushes.Red, 25, 60);
             string perNumber = null;
             string[] strNumber = new string[] { "100%", " 90%", " 80%", " 70%", " 60%", " 50%", " 40%", " 30%", " 20%", " 10%", "  0%" };
-            int j2 = 98;
+            int labelY = 98;
             // Labels start at y = 98, 8 px above each grid line, stepping 26 px from "100%" down
             // to "  0%" at y = 358.
             for (i = 0; i < 11; i++)
             {
-                perNumber = strNumber[i].ToString();
-                g.DrawString(perNumber, minFont, Brushes.Red, 25, j2);
-                j2 = j2 + 26;
+                perNumber = strNumber[i];
+                g.DrawString(perNumber, minFont, Brushes.Red, 25, labelY);
+                labelY = labelY + 26;
             }
             //计算每个商品的销售百分比
             float[] every = new float[12];
@@ -654,11 +653,11 @@ namespace MarketServer.UI
                     int columnCount = dgvExcel.Columns.Count;//计算DataGridView实际的列数
                     int rowCount = dgvExcel.Rows.Count;//计算DataGridView实际的行数
                     //准备excel
-                    Object[,] j = new Object[rowCount + 1, columnCount];
+                    Object[,] cells = new Object[rowCount + 1, columnCount];
                     //取开始的列的名字.
                     for (int k = 0; k < dgvExcel.Columns.Count; k++)
                     {
-                        j[0, k] = dgvExcel.Columns[k].HeaderText;
+                        cells[0, k] = dgvExcel.Columns[k].HeaderText;
                     }
                     //赋要导出的数据
                     for (int x = 1; x <= dgvExcel.Rows.Count; x++)
@@ -669,11 +668,11 @@ namespace MarketServer.UI
                             {
                                 // Decimal cells are written as zh-CN currency text with two
                                 // decimals, not as numbers; an empty one as empty text.
-                                j[x, y] = ((decimal)dgvExcel[y, x - 1].Value).ToString("C2", CultureInfo.CreateSpecificCulture("zh-CN"));
+                                cells[x, y] = ((decimal)dgvExcel[y, x - 1].Value).ToString("C2", CultureInfo.CreateSpecificCulture("zh-CN"));
                             }
                             else
                             {
-                                j[x, y] = Convert.ToString(dgvExcel[y, x - 1].Value);
+                                cells[x, y] = Convert.ToString(dgvExcel[y, x - 1].Value);
                             }
                         }
                     }
@@ -681,7 +680,7 @@ namespace MarketServer.UI
                     Excel.Range range = (Excel.Range)worksheet.get_Range
 
                    (excel.Cells[1, 1], excel.Cells[rowCount + 1, columnCount]);
-                    range.Value2 = j;
+                    range.Value2 = cells;
                     Application.DoEvents();
 
                     range = (Excel.Range)worksheet.get_Range(excel.Cells[1, 1], excel.Cells[1, columnCount]);
@@ -752,12 +751,12 @@ namespace MarketServer.UI
                         case "ReplyText":
                             {
                                 XmlNodeList list = xmlE.ChildNodes;
-                                foreach (XmlNode list1 in list)
+                                foreach (XmlNode textNode in list)
                                 {
-                                    XmlElement list2 = (XmlElement)list1;
-                                    if (list2.Name == "Text")
+                                    XmlElement textElement = (XmlElement)textNode;
+                                    if (textElement.Name == "Text")
                                     {
-                                        ReplyList.Add(list2.InnerText);
+                                        ReplyList.Add(textElement.InnerText);
                                     }
                                 }
                                 break;
@@ -1081,8 +1080,7 @@ namespace MarketServer.UI
         internal static bool FilterSenWords(Control control, int type)
         {
             bool flag = false;
-            string content = null;
-            content = control.Text;
+            string content = control.Text;
             foreach (string w in SenWords)
             {
                 if (content.Contains(w))
@@ -1130,8 +1128,8 @@ namespace MarketServer.UI
         //当按下的键为"回车键"时,按下的键为"tab"键
         internal static void SendTab(KeyPressEventArgs e)
         {
-            // 13 is Enter. The key is not marked handled, so the box still receives it.
-            if (e.KeyChar == 13)//对于回车键
+            // The key is not marked handled, so the box still receives it.
+            if (e.KeyChar == '\r')//对于回车键
             {
                 SendKeys.Send("{Tab}");
             }
@@ -1145,8 +1143,8 @@ namespace MarketServer.UI
             Point point = bounds.Location;
             // Draws the 1-based row number right-aligned in the row header, 4 px short of its
             // width.
-            Rectangle rectangle1 = new Rectangle(point.X, e.RowBounds.Location.Y, dgv.RowHeadersWidth - 4, e.RowBounds.Height);
-            TextRenderer.DrawText(e.Graphics, (e.RowIndex + 1).ToString(), dgv.RowHeadersDefaultCellStyle.Font, rectangle1, dgv.RowHeadersDefaultCellStyle.ForeColor, TextFormatFlags.VerticalCenter | TextFormatFlags.Right);
+            Rectangle rectangle = new Rectangle(point.X, e.RowBounds.Location.Y, dgv.RowHeadersWidth - 4, e.RowBounds.Height);
+            TextRenderer.DrawText(e.Graphics, (e.RowIndex + 1).ToString(), dgv.RowHeadersDefaultCellStyle.Font, rectangle, dgv.RowHeadersDefaultCellStyle.ForeColor, TextFormatFlags.VerticalCenter | TextFormatFlags.Right);
         }
         #endregion
 

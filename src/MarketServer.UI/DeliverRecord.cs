@@ -17,14 +17,14 @@ namespace MarketServer.UI
         /// <summary>
         /// 数据是否初始化完成
         /// </summary>
-        private bool InintData = false;
+        private bool InitData = false;
 
         private bool isLoad = true;
 
         //创建数据集
         private DataTable dataTable;
 
-        bool conn = false;
+        bool isRequireUpdateClient = false;
 
         public DeliverRecord()
         {
@@ -124,7 +124,7 @@ namespace MarketServer.UI
                     // it to push a client data update once, on close.
                     if (GoodsInfoManager.GetGoodsInfoById(giId).GiNumber == 0)
                     {
-                        conn = true;
+                        isRequireUpdateClient = true;
                     }
                 }
             }
@@ -169,7 +169,7 @@ namespace MarketServer.UI
                 PopMessage pm = new PopMessage(arr);
                 pm.Show();
             }
-            InintData = true;
+            InitData = true;
         }
 
         #endregion
@@ -326,7 +326,7 @@ namespace MarketServer.UI
             // CellValueChanged also fires while GetGoodsInfo fills the grid row by row. Until that
             // load has finished, this guard stops subtotals and totals from being worked out on
             // half-filled rows.
-            if (!InintData)
+            if (!InitData)
             {
                 return;
             }
@@ -336,7 +336,7 @@ namespace MarketServer.UI
                 {
                     // The handler's own writes to the cell must not run it again: Mono raises
                     // CellValueChanged even for an unchanged value, which would never end.
-                    InintData = false;
+                    InitData = false;
                     long TotalNumber = 0;
                     // A lone "-" is what the cell holds just after the user types the minus sign.
                     // The dirty-state handler commits every keystroke, so this case is skipped to
@@ -419,7 +419,7 @@ namespace MarketServer.UI
                 }
                 finally
                 {
-                    InintData = true;
+                    InitData = true;
                 }
             }
         }
@@ -557,7 +557,7 @@ namespace MarketServer.UI
 
         private void pbClose_Click(object sender, EventArgs e)
         {
-            if (conn)
+            if (isRequireUpdateClient)
             {
                 Common.UpateClientData(1);
             }

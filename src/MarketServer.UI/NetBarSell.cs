@@ -143,7 +143,7 @@ namespace MarketServer.UI
             }
             if (DialogResult.OK == MessageBox.Show("确认要购买吗？", "购买提示", MessageBoxButtons.OKCancel, MessageBoxIcon.Question))
             {
-                bool isRequireUpdataClient = false;
+                bool isRequireUpdateClient = false;
                 int successCount = 0;
                 int failCount = 0;
                 for (int i = 0; i < this.dgvBuyList.RowCount; i++)
@@ -179,7 +179,7 @@ namespace MarketServer.UI
                                 //需要更新客户端，库存为0
                                 if (goodNumber == 0)
                                 {
-                                    isRequireUpdataClient = true;
+                                    isRequireUpdateClient = true;
                                 }
                                 successCount++;
                             }
@@ -208,7 +208,7 @@ namespace MarketServer.UI
                 this.dgvBuyList.Rows.Clear();//清空已选商品列表
                 this.BuyListCurrentRowIndex = 0;
                 //修改售完商品状态
-                if (isRequireUpdataClient)
+                if (isRequireUpdateClient)
                 {
                     Common.UpateClientData(1);
                 }

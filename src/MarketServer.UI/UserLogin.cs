@@ -62,7 +62,7 @@ namespace MarketServer.UI
         return;
       }
 
-      if (txtPassword.Text.Trim() == Convert.ToString(password.Substring(password.IndexOf("#") + 1)))
+      if (txtPassword.Text.Trim() == password.Substring(password.IndexOf("#") + 1))
       {
         //判断是否换管理员
         if (!Common.isChangeAdmin)
