@@ -30,8 +30,8 @@ Module Main
         End If
         '删除共享名
         If cmdArgs(1).ToLower = "/del" Then
-            Dim dsn As New ConfigMarket
-            dsn.DeleteSharedName()
+            Dim delconfig As New ConfigMarket
+            delconfig.DeleteSharedName()
             Return
         End If
         '手工配置
